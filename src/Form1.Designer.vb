@@ -65,6 +65,7 @@ Partial Class Form1
     Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -119,6 +120,7 @@ Partial Class Form1
         Me.TextBox10 = New System.Windows.Forms.TextBox()
         Me.TextBox11 = New System.Windows.Forms.TextBox()
         Me.TextBox12 = New System.Windows.Forms.TextBox()
+        Me.Button1 = New System.Windows.Forms.Button()
         Me.MenuStrip1.SuspendLayout()
         Me.LaserOptionGroupBox.SuspendLayout()
         Me.SuspendLayout()
@@ -525,10 +527,20 @@ Partial Class Form1
         Me.TextBox12.Size = New System.Drawing.Size(86, 22)
         Me.TextBox12.TabIndex = 41
         '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(556, 490)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(85, 26)
+        Me.Button1.TabIndex = 42
+        Me.Button1.Text = "Triangulate"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
         'Form1
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 15)
         Me.ClientSize = New System.Drawing.Size(816, 513)
+        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.TextBox12)
         Me.Controls.Add(Me.TextBox11)
         Me.Controls.Add(Me.TextBox10)

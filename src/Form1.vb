@@ -891,7 +891,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim r1, r2, r3 As Double
         r1 = CDbl(TextBox1.Text)
         r2 = CDbl(TextBox2.Text)
