@@ -77,6 +77,11 @@ Module FormDriver
         Return {Math.Cos(f.a) * r, 700 * Math.Cos(f.b) + 830 * Math.Cos(f.b + f.c) + 600, -Math.Sin(f.a) * r}
     End Function
 
+    Sub AssertReaches(f As Form1, p As Double())
+        Dim r = Reach(f)
+        Assert.Equal(p(0), r(0), 2) : Assert.Equal(p(1), r(1), 2) : Assert.Equal(p(2), r(2), 2)
+    End Sub
+
     ''' <summary>Runs act, closing the message box it opens; returns that box's text.</summary>
     Function MessageOf(act As Action) As String
         Dim text As String = Nothing

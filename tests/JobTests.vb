@@ -3,9 +3,8 @@ Public Class JobTests
     Private Const Deg = Math.PI / 180
 
     Private Shared Sub AssertReached(f As Form1)
-        Dim r = Reach(f)
         Assert.Equal("Resolved", Box(f, "TextBox7").Text)
-        Assert.Equal(f.x, r(0), 2) : Assert.Equal(f.y, r(1), 2) : Assert.Equal(f.z, r(2), 2)
+        AssertReaches(f, {f.x, f.y, f.z})
         Assert.Equal(f.a / Deg, Number(f, "TextBox1"), 3)
         Assert.Equal(f.b / Deg, Number(f, "TextBox2"), 3)
         Assert.Equal(f.c / Deg, Number(f, "TextBox3"), 3)
@@ -162,8 +161,7 @@ Public Class JobTests
             Raise(f, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 300, 200, 0))
             Assert.Equal(-c, f.c, 6)
             Assert.NotEqual(b, f.b, 3)
-            Dim r = Reach(f)
-            Assert.Equal(p(0), r(0), 2) : Assert.Equal(p(1), r(1), 2) : Assert.Equal(p(2), r(2), 2)
+            AssertReaches(f, p)
             Assert.Equal(f.b / Deg, Number(f, "TextBox2"), 3)
         End Using
     End Sub

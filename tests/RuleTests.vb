@@ -11,8 +11,7 @@ Public Class RuleTests
         Using f = Shown()
             MoveTo(f, 300, 200)
             Assert.Equal("Resolved", Solved(f, f.x + 200, f.y - 150, f.z + 100))
-            Dim r = Reach(f)
-            Assert.Equal(f.x, r(0), 2) : Assert.Equal(f.y, r(1), 2) : Assert.Equal(f.z, r(2), 2)
+            AssertReaches(f, {f.x, f.y, f.z})
         End Using
     End Sub
 
