@@ -148,6 +148,7 @@ Public Class Form1
         DrawLineonScreen(Position1, Position2, PenLine, e)
         Position2.x = x3 : Position2.y = y3 : Position2.z = z3
         DrawLineonScreen(Position1, Position2, PenLine, e)
+        PenCX.Dispose() : PenCY.Dispose() : PenCZ.Dispose() : PenLine.Dispose() : PenTriangle.Dispose()
     End Sub
 
     Public Sub DrawArm(ByVal e As System.Windows.Forms.PaintEventArgs)
@@ -308,6 +309,7 @@ Public Class Form1
             DrawLineonScreen2(xlb, ylb, zlb, x, y, z, PenSWL, e)
 
         End If
+        PenLink.Dispose() : PenShaft.Dispose() : PenSWJ.Dispose() : PenSWL.Dispose() : PenMPLL.Dispose() : PenHCMP.Dispose() : PenMW.Dispose() : PenMP.Dispose()
 
     End Sub
 
@@ -624,6 +626,7 @@ Public Class Form1
         ' from here and never jumps.
         mousex = LocalMousePosition.X : mousey = LocalMousePosition.Y
         Me.Invalidate()
+        PenCMP.Dispose()
 
     End Sub
 
@@ -645,9 +648,9 @@ Public Class Form1
         k1 = 0
         ' Newton iteration on the joint angles a, b, c toward the target x, y, z. Each pass checks
         ' the error before updating, so a target already within tolerance leaves the angles
-        ' untouched. If the Jacobian is singular, or there are too many passes, both the target
-        ' and the angles go back to their values on entry. The move is then rejected and the text
-        ' boxes show the old values.
+        ' untouched. If the Jacobian is singular, or there are too many passes, the angles go back
+        ' to their values on entry and the target to the point those angles reach. The move is
+        ' then rejected and the text boxes show the old values.
         Do While Resolve <> 1
             ' The forward model uses humerus and radius, while the Jacobian below uses L2 and L3 +
             ' L4. They agree only while humerus = L2 = 700 and radius = L3 + L4 = 645 + 185 = 830.
@@ -672,7 +675,7 @@ Public Class Form1
             ' Determinant by expansion along the third row, reusing the 2x2 minors dx2, dy2, dz2
             ' of the first two rows.
             DetJ = (dx2) * J(3, 3) + (dy2) * J(3, 2) + (dz2) * J(3, 1)
-            If Math.Abs(DetJ) < tol1 Then TextBox7.Text = "Indeterminant Position" : x = x1 : a = a1 : y = y1 : b = b1 : z = z1 : c = c1 : Exit Sub
+            If Math.Abs(DetJ) < tol1 Then TextBox7.Text = "Indeterminant Position" : a = a1 : b = b1 : c = c1 : AngletoPosition() : TextBox4.Text = Format(x, "0.0000") : TextBox5.Text = Format(y, "0.0000") : TextBox6.Text = Format(z, "0.0000") : Exit Sub
             ' Jin is the adjugate of J, so Jin / DetJ is its inverse and the loop below is one
             ' Newton step: deltang = J^-1 * error.
             Jin(1, 1) = J(2, 2) * J(3, 3) - J(2, 3) * J(3, 2) : Jin(1, 2) = J(1, 3) * J(3, 2) - J(1, 2) * J(3, 3) : Jin(1, 3) = J(1, 2) * J(2, 3) - J(1, 3) * J(2, 2)
@@ -691,7 +694,7 @@ Public Class Form1
             k1 = k1 + 1
             ' k1 is counted after the update, so at most 26 steps run before the arm is restored
             ' and marked Unresolved.
-            If k1 > 25 Then x = x1 : a = a1 : y = y1 : b = b1 : z = z1 : c = c1 : TextBox7.Text = "Unresolved" : Exit Sub
+            If k1 > 25 Then a = a1 : b = b1 : c = c1 : AngletoPosition() : TextBox4.Text = Format(x, "0.0000") : TextBox5.Text = Format(y, "0.0000") : TextBox6.Text = Format(z, "0.0000") : TextBox7.Text = "Unresolved" : Exit Sub
         Loop
 
     End Sub
@@ -1077,6 +1080,7 @@ Public Class Form1
             LMScr(3, k) = LMScr(3, k) + LMTrans.z
 
         Next
+        RegLineW.Dispose() : RegLineP.Dispose() : RegLineB.Dispose()
     End Sub
 
     ''' <summary>

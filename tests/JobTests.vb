@@ -79,6 +79,13 @@ Public Class JobTests
             Assert.Equal(f.z, Number(f, "TextBox6"), 3)
             AssertReached(f)
             Assert.True(Pixels(Painted(f), Color.Red).Count > guides + 20)
+            For i = 1 To 400
+                Raise(f, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 308, 206, 120))
+            Next
+            Assert.Equal("Unresolved", Box(f, "TextBox7").Text)
+            AssertReaches(f, {Number(f, "TextBox4"), Number(f, "TextBox5"), Number(f, "TextBox6")})
+            Raise(f, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 308, 206, -120))
+            AssertReached(f)
         End Using
     End Sub
 

@@ -22,6 +22,7 @@ Public Class RuleTests
             Dim arm = {f.a, f.b, f.c}
             Assert.Equal("Unresolved", Solved(f, 5000, 600, 0))
             Assert.Equal(arm, {f.a, f.b, f.c})
+            AssertReaches(f, {f.x, f.y, f.z})
         End Using
     End Sub
 
@@ -33,6 +34,7 @@ Public Class RuleTests
             Dim arm = {f.a, f.b, f.c}
             Assert.Equal("Indeterminant Position", Solved(f, f.x + 10, f.y, f.z))
             Assert.Equal(arm, {f.a, f.b, f.c})
+            AssertReaches(f, {f.x, f.y, f.z})
         End Using
     End Sub
 
