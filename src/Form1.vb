@@ -632,16 +632,14 @@ Public Class Form1
 
     Public Sub AngleResolve()
         '''''''''''''''''''''Jacobin Based''''''''''''''''''''''''''
-        Dim error1(3), tol1, a1, b1, c1, x1, y1, z1, dx, dy, dz, dx2, dy2, dz2, DetJ As Double
+        Dim error1(3), tol1, a1, b1, c1, dx, dy, dz, dx2, dy2, dz2, DetJ As Double
         Dim i1, j1, k1, Resolve As Integer
         Dim erf As String = vbCrLf
         ' tol is a form field that LengthResolve sets to one millionth. Resetting it here keeps
         ' the joint solver at 0.001, whichever solver ran last.
         tol = 1 / 1000
 
-        ' The locals x1, y1, z1 shadow the form fields of the same name, so this backup does not
-        ' disturb the triangle vertices used by LengthResolve.
-        x1 = x : a1 = a : y1 = y : b1 = b : z1 = z : c1 = c
+        a1 = a : b1 = b : c1 = c
 
         tol1 = 1 / 1000
 
