@@ -38,7 +38,7 @@ Partial Class Form1
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents TrajectoryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnu_SequentialJoint As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnu_SingleAxisCartesian As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_CartesianXY As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnu_Polar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents txbxTrajMode As System.Windows.Forms.TextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
@@ -94,7 +94,7 @@ Partial Class Form1
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.TrajectoryToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnu_SequentialJoint = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnu_SingleAxisCartesian = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnu_CartesianXY = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnu_CartesianXZ = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnu_CartesianYZ = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnu_Polar = New System.Windows.Forms.ToolStripMenuItem()
@@ -309,7 +309,7 @@ Partial Class Form1
         '
         'TrajectoryToolStripMenuItem
         '
-        Me.TrajectoryToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnu_SequentialJoint, Me.mnu_SingleAxisCartesian, Me.mnu_CartesianXZ, Me.mnu_CartesianYZ, Me.mnu_Polar, Me.mnu_3DLaserMeter, Me.ManipulatorMotionToolStripMenuItem})
+        Me.TrajectoryToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnu_SequentialJoint, Me.mnu_CartesianXY, Me.mnu_CartesianXZ, Me.mnu_CartesianYZ, Me.mnu_Polar, Me.mnu_3DLaserMeter, Me.ManipulatorMotionToolStripMenuItem})
         Me.TrajectoryToolStripMenuItem.Name = "TrajectoryToolStripMenuItem"
         Me.TrajectoryToolStripMenuItem.Size = New System.Drawing.Size(86, 24)
         Me.TrajectoryToolStripMenuItem.Text = "Trajectory"
@@ -320,11 +320,11 @@ Partial Class Form1
         Me.mnu_SequentialJoint.Size = New System.Drawing.Size(213, 24)
         Me.mnu_SequentialJoint.Text = "Sequential_Joint"
         '
-        'mnu_SingleAxisCartesian
+        'mnu_CartesianXY
         '
-        Me.mnu_SingleAxisCartesian.Name = "mnu_SingleAxisCartesian"
-        Me.mnu_SingleAxisCartesian.Size = New System.Drawing.Size(213, 24)
-        Me.mnu_SingleAxisCartesian.Text = "Cartesian_XY"
+        Me.mnu_CartesianXY.Name = "mnu_CartesianXY"
+        Me.mnu_CartesianXY.Size = New System.Drawing.Size(213, 24)
+        Me.mnu_CartesianXY.Text = "Cartesian_XY"
         '
         'mnu_CartesianXZ
         '

@@ -945,7 +945,7 @@ Public Class Form1
         TextBox12.Visible = False
     End Sub
 
-    Private Sub mnu_SingleAxisCartesian_Click(sender As Object, e As EventArgs) Handles mnu_SingleAxisCartesian.Click
+    Private Sub mnu_CartesianXY_Click(sender As Object, e As EventArgs) Handles mnu_CartesianXY.Click
         TrajMode = "CartesianXY" : txbxTrajMode.Text = TrajMode
         LaserOptionGroupBox.Visible = False
         RadioButton1.Visible = False
