@@ -157,7 +157,6 @@ Public Class Form1
         Dim PenSWJ As New Pen(Color.Red, 0)
         Dim PenSWL As New Pen(Color.Red, 0)
         Dim PenMPLL As New Pen(Color.Gray, 1)
-        Dim PenHCMP As New Pen(Color.BlueViolet, 1)
         PenSWL.DashStyle = Drawing2D.DashStyle.Dash
         Dim PenMW As New Pen(Color.Black, 0)
         Dim PenMP As New Pen(Color.DarkBlue, 0)
@@ -309,7 +308,7 @@ Public Class Form1
             DrawLineonScreen2(xlb, ylb, zlb, x, y, z, PenSWL, e)
 
         End If
-        PenLink.Dispose() : PenShaft.Dispose() : PenSWJ.Dispose() : PenSWL.Dispose() : PenMPLL.Dispose() : PenHCMP.Dispose() : PenMW.Dispose() : PenMP.Dispose()
+        PenLink.Dispose() : PenShaft.Dispose() : PenSWJ.Dispose() : PenSWL.Dispose() : PenMPLL.Dispose() : PenMW.Dispose() : PenMP.Dispose()
 
     End Sub
 
@@ -355,9 +354,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
-        LocalMousePosition = PointToClient(Cursor.Position)
         Dim dphi, dx, dy, drho, rho, dz As Double
-        Dim PenCMP As New Pen(Color.Red, 1)
         LocalMousePosition = PointToClient(Cursor.Position)
         '''''''Control Point for single Click control for world coordinate''''''''''''
         If My.Computer.Keyboard.ShiftKeyDown = False Then
@@ -626,7 +623,6 @@ Public Class Form1
         ' from here and never jumps.
         mousex = LocalMousePosition.X : mousey = LocalMousePosition.Y
         Me.Invalidate()
-        PenCMP.Dispose()
 
     End Sub
 
@@ -634,7 +630,6 @@ Public Class Form1
         '''''''''''''''''''''Jacobin Based''''''''''''''''''''''''''
         Dim error1(3), tol1, a1, b1, c1, dx, dy, dz, dx2, dy2, dz2, DetJ As Double
         Dim i1, j1, k1, Resolve As Integer
-        Dim erf As String = vbCrLf
         ' tol is a form field that LengthResolve sets to one millionth. Resetting it here keeps
         ' the joint solver at 0.001, whichever solver ran last.
         tol = 1 / 1000
@@ -1060,9 +1055,6 @@ Public Class Form1
     ''' </summary>
     Public Sub DrawLaserBeam(ByVal Scfact As Single)
         Dim k As Integer
-        Dim RegLineW As New Pen(Color.Black, 0)
-        Dim RegLineP As New Pen(Color.DarkRed, 0)
-        Dim RegLineB As New Pen(Color.DarkBlue, 0)
         For k = 1 To 10
             Dim TempX, TempY, TempZ As Single
             TempX = LMBox(1, k)
@@ -1078,7 +1070,6 @@ Public Class Form1
             LMScr(3, k) = LMScr(3, k) + LMTrans.z
 
         Next
-        RegLineW.Dispose() : RegLineP.Dispose() : RegLineB.Dispose()
     End Sub
 
     ''' <summary>
