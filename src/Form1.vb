@@ -165,11 +165,11 @@ Public Class Form1
 
         '''''''''''''''''''''Six Link Kinematicanalysis'''''''''''''''''
 
-        pt.x = 0 * 1 : pt.y = 0 * 1 : pt.z = 0 * 1 : Dim pt2 As RealPoint = pt
+        pt.x = 0 : pt.y = 0 : pt.z = 0 : Dim pt2 As RealPoint = pt
 
         ' The base shaft runs from the origin up to height yba, then out to the shoulder at
         ' horizontal distance xba from the base axis, for example (300, 600, 0) when a = 0.
-        pt2.x = 0 : pt2.y = yba : pt2.z = 0 * 1 : DrawLineonScreen(pt, pt2, PenShaft, e)            ''''''Shoulder point
+        pt2.x = 0 : pt2.y = yba : pt2.z = 0 : DrawLineonScreen(pt, pt2, PenShaft, e)            ''''''Shoulder point
         pt = pt2 : pt2 = MemberPoint(0, 0, 0, 0, 0, 0) : DrawLineonScreen(pt, pt2, PenShaft, e)
 
         '''''''''''''''''''First Link''''''''''''''''''''''''''
@@ -1009,7 +1009,7 @@ Public Class Form1
     End Sub
 
     Private Sub mnu_3DLaserMeter_Click(sender As Object, e As EventArgs) Handles mnu_3DLaserMeter.Click
-        TrajMode = "3DLaserMeter" : txbxTrajMode.Text = "3DLaserMeter"
+        TrajMode = "3DLaserMeter" : txbxTrajMode.Text = TrajMode
         LaserOptionGroupBox.Visible = True
         RadioButton1.Visible = True
         RadioButton2.Visible = True
