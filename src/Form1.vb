@@ -912,10 +912,10 @@ Public Class Form1
     ''' 7 - 2π ≈ 0.717. The result is a Single, so a Double angle loses precision each time it
     ''' passes through here.
     ''' </summary>
-    Private Function LimitAngle(ByVal aangle As Double) As Single
+    Private Function LimitAngle(ByVal angle As Double) As Single
         Dim cf As Double
-        cf = CLng(aangle) \ 6
-        If Math.Abs(aangle) > 2 * PI Then LimitAngle = aangle - cf * 2 * PI Else LimitAngle = aangle
+        cf = CLng(angle) \ 6
+        If Math.Abs(angle) > 2 * PI Then LimitAngle = angle - cf * 2 * PI Else LimitAngle = angle
 
     End Function
 
